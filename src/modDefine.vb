@@ -446,4 +446,29 @@ Module modDefine
     Public TargetType As Short
     Public TmpTarget As Short
 
+    '******************************************************************************
+    '                     Built-in image readers (modFile)
+    '******************************************************************************
+    Public Enum PROCESSOR
+        STM32
+        ML674001
+        S1C63177
+        FR81
+        S1C63658
+    End Enum
+
+    Public Enum RSRCTYPE
+        DWR_S02DN_Channel_Plan_Japan
+        CYVIZO_Channel_Plan_Eu_CE33_38_V1
+        CYVIZO_Channel_Plan_Eu_CE42_48_V1
+        CYVIZO_Channel_Plan_US_Taiwan_UL14_25_V1
+        CYVIZO_Channel_Plan_US_Taiwan_UL30_41_V1
+        CYVIZO_Channel_Plan_US_US_Canada_UL42_51_V1
+        CYVIZO_Channel_Plan_Japan_V2
+        DWR_S02DN_Channel_Plan_WH
+        DWR_S02DN_Channel_Plan_1_2G
+        DWR_S02DN_CPU
+        DWR_S01D_RM
+    End Enum
+
 End Module
