@@ -41,12 +41,12 @@ Public Class ImageReaderTests
 
         For Each image In images
             Assert.True(modFile.Read_Resource_CPU(PROCESSOR.STM32, image.Type))
-            Dim page = image.Address \ &H100
+            Dim page = image.Address \ &H100, slot = image.Address Mod &H100
             Assert.Equal(page, UBound(FlashRom))
             Assert.Equal(UBound(FlashRom), UBound(ReadFlashRom))
             Assert.Equal(page * &H100, FlashRom(page).PageStartAddress)
-            Assert.Equal(image.Bytes, {FlashRom(page).data(image.Address Mod &H100), FlashRom(page).data(image.Address Mod &H100 + 1)})
-            Assert.Equal(CShort(&HFF), FlashRom(page).data(image.Address Mod &H100 - 1))
+            Assert.Equal(image.Bytes, {FlashRom(page).data(slot), FlashRom(page).data(slot + 1)})
+            Assert.Equal(CShort(&HFF), FlashRom(page).data(slot - 1))
         Next
     End Sub
 
