@@ -19,92 +19,92 @@ Module modMsg
         ' A number not listed here still reaches NormalFinish and shows an empty box with only an
         ' OK button, since Msg starts empty and intStyle at zero.
         Select Case intMsg
-            Case 110
+            Case MSG_COMPLETE_DWT_B01
                 Msg = "Firmware of DWT-B01 was updated to 1.20." & vbCrLf
                 Msg = Msg & "Please confirm a version from a VERSION menu of DWT-B01."
                 intStyle = vbInformation
                 GoTo NormalFinish
-            Case 111
+            Case MSG_COMPLETE_DWR_S01D
                 Msg = "Firmware of DWR-S01D was updated to 1.12." & vbCrLf
                 Msg = Msg & "Please confirm a version from a VERSION menu of DWR-S01D."
                 intStyle = vbInformation
                 GoTo NormalFinish
-            Case 112
+            Case MSG_COMPLETE_DWT_P01
                 Msg = "Firmware of DWT-P01 was updated to 1.20." & vbCrLf
                 Msg = Msg & "Please confirm a version from a VERSION menu of DWT-P01."
                 intStyle = vbInformation
                 GoTo NormalFinish
-            Case 113
+            Case MSG_COMPLETE_DWM_01
                 Msg = "Firmware of DWM-01 was updated to 1.10." & vbCrLf
                 Msg = Msg & "Please confirm a version from a VERSION menu of DWM-01."
                 intStyle = vbInformation
                 GoTo NormalFinish
-            Case 114
+            Case MSG_COMPLETE_DWT_B01_E
                 Msg = "Firmware of DWT-B01 was updated to 2.10." & vbCrLf
                 Msg = Msg & "Please confirm a version from a VERSION menu of DWT-B01."
                 intStyle = vbInformation
                 GoTo NormalFinish
-            Case 115
+            Case MSG_COMPLETE_DWT_P01_E
                 Msg = "Firmware of DWT-P01 was updated to 2.10." & vbCrLf
                 Msg = Msg & "Please confirm a version from a VERSION menu of DWT-P01."
                 intStyle = vbInformation
                 GoTo NormalFinish
-            Case 116
+            Case MSG_COMPLETE_DWR_S02D
                 Msg = "Firmware of DWR-S02D was updated to 1.02." & vbCrLf
                 Msg = Msg & "Please confirm a version from a VERSION menu of DWR-S02D."
                 intStyle = vbInformation
                 GoTo NormalFinish
-            Case 117
+            Case MSG_COMPLETE_DWM_02
                 Msg = "Firmware of DWM-02 was updated to 1.01." & vbCrLf
                 Msg = Msg & "Please confirm a version from a VERSION menu of DWM-02."
                 intStyle = vbInformation
                 GoTo NormalFinish
-            Case 120
+            Case MSG_COMPLETE_DWR_S02DN
                 Msg = "Firmware of DWR-S02DN was updated to 1.18." & vbCrLf
                 Msg = Msg & "Please confirm a version from a VERSION menu of DWR-S02DN."
                 intStyle = vbInformation
                 GoTo NormalFinish
-            Case 11
-                ' The selector is the literal 11, so only the Case 11 text is ever used; the same
-                ' holds for the device name in 100, 102 and 103.
-                Select Case 11
-                    Case 1
+            Case MSG_VERSION
+                ' The selector is the constant DEF_TARGET, so only the TARGET_DWR_S02DN text is ever
+                ' used; the same holds for the device name in 100, 102 and 103.
+                Select Case DEF_TARGET
+                    Case TARGET_DWT_B01
                         Msg = "Version 1.20 Updater for DWT-B01 Version 1.XX unit." & vbCrLf & vbCrLf
                         Msg = Msg & "                               and" & vbCrLf & vbCrLf
                         Msg = Msg & "Version 2.10 Updater for DWT-B01 Version 2.XX unit."
-                    Case 2
+                    Case TARGET_DWR_S01D
                         Msg = "DWR-S01D Version 1.12 Updater"
-                    Case 3
+                    Case TARGET_DWT_P01
                         Msg = "Version 1.20 Updater for DWT-P01 Version 1.XX unit." & vbCrLf & vbCrLf
                         Msg = Msg & "                               and" & vbCrLf & vbCrLf
                         Msg = Msg & "Version 2.10 Updater for DWT-P01 Version 2.XX unit."
-                    Case 4
+                    Case TARGET_DWM_01
                         Msg = "DWM-01 Version 1.10 Updater"
-                    Case 7
+                    Case TARGET_DWR_S02D
                         Msg = "DWR-S02D Version 1.02 Updater"
-                    Case 8
+                    Case TARGET_DWM_02
                         Msg = "DWM-02 Version 1.01 Updater"
-                    Case 11
+                    Case TARGET_DWR_S02DN
                         Msg = "DWR-S02DN Version 1.18 Updater"
                 End Select
                 intStyle = vbOKOnly
                 GoTo NormalFinish
-            Case 100
+            Case MSG_ERR_CONNECT
                 Msg = "Please identify connection between "
-                Select Case 11
-                    Case 1
+                Select Case DEF_TARGET
+                    Case TARGET_DWT_B01
                         Msg = Msg & "DWT-B01"
-                    Case 2
+                    Case TARGET_DWR_S01D
                         Msg = Msg & "DWR-S01D"
-                    Case 3
+                    Case TARGET_DWT_P01
                         Msg = Msg & "DWT-P01"
-                    Case 4
+                    Case TARGET_DWM_01
                         Msg = Msg & "DWM-01"
-                    Case 7
+                    Case TARGET_DWR_S02D
                         Msg = Msg & "DWR-S02D"
-                    Case 8
+                    Case TARGET_DWM_02
                         Msg = Msg & "DWM-02"
-                    Case 11
+                    Case TARGET_DWR_S02DN
                         Msg = Msg & "DWR-S02DN"
                 End Select
                 Msg = Msg & " and PC." & vbCrLf
@@ -113,46 +113,46 @@ Module modMsg
                 ' information style.
                 intStyle = vbCritical
                 GoTo NormalFinish
-            Case 101
+            Case MSG_ERR_DESTINATION
                 Msg = "Unknown destination was detected."
                 intStyle = vbCritical
                 GoTo NormalFinish
-            Case 102
+            Case MSG_ERR_UPDATE
                 Msg = "An error occurred during update. After rebooting "
-                Select Case 11
-                    Case 1
+                Select Case DEF_TARGET
+                    Case TARGET_DWT_B01
                         Msg = Msg & "DWT-B01"
-                    Case 2
+                    Case TARGET_DWR_S01D
                         Msg = Msg & "DWR-S01D"
-                    Case 3
+                    Case TARGET_DWT_P01
                         Msg = Msg & "DWT-P01"
-                    Case 4
+                    Case TARGET_DWM_01
                         Msg = Msg & "DWM-01"
-                    Case 7
+                    Case TARGET_DWR_S02D
                         Msg = Msg & "DWR-S02D"
-                    Case 8
+                    Case TARGET_DWM_02
                         Msg = Msg & "DWM-02"
-                    Case 11
+                    Case TARGET_DWR_S02DN
                         Msg = Msg & "DWR-S02DN"
                 End Select
                 Msg = Msg & ", please update it again."
                 intStyle = vbCritical
                 GoTo NormalFinish
-            Case 103
-                Select Case 11
-                    Case 1
+            Case MSG_VERSION_DETAIL
+                Select Case DEF_TARGET
+                    Case TARGET_DWT_B01
                         Msg = "DWT-B01 Version 1.20/2.10 Updater" & vbCrLf & vbCrLf
-                    Case 2
+                    Case TARGET_DWR_S01D
                         Msg = "DWR-S01D Version 1.12 Updater" & vbCrLf & vbCrLf
-                    Case 3
+                    Case TARGET_DWT_P01
                         Msg = "DWT-P01 Version 1.20/2.10 Updater" & vbCrLf & vbCrLf
-                    Case 4
+                    Case TARGET_DWM_01
                         Msg = "DWM-01 Version 1.10 Updater" & vbCrLf & vbCrLf
-                    Case 7
+                    Case TARGET_DWR_S02D
                         Msg = "DWR-S02D Version 1.02 Updater" & vbCrLf & vbCrLf
-                    Case 8
+                    Case TARGET_DWM_02
                         Msg = "DWM-02 Version 1.01 Updater" & vbCrLf & vbCrLf
-                    Case 11
+                    Case TARGET_DWR_S02DN
                         Msg = "DWR-S02DN Version 1.18 Updater" & vbCrLf & vbCrLf
                 End Select
                 Msg = Msg & "GUI Version: 1.01" & vbCrLf & vbCrLf
