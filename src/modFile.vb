@@ -91,13 +91,13 @@ Module modFile
 
                             If tgt = PROCESSOR.ML674001 Or tgt = PROCESSOR.S1C63177 Or _
                                tgt = PROCESSOR.FR81 Or tgt = PROCESSOR.S1C63658 Then
-                                If CurrentAddress < &H200& Or CurrentAddress > &HFFF& Then
+                                If CurrentAddress < EEP_CH_PLAN_ADR Or CurrentAddress > MAX_V1_TX_EEPROM_SIZE Then
                                     Return False
                                 End If
                             Else
                                 ' Only the first address of each data record is checked; anything
                                 ' outside 200h to 1FFFh rejects the whole image.
-                                If CurrentAddress < &H200& Or CurrentAddress > &H1FFF& Then
+                                If CurrentAddress < EEP_CH_PLAN_ADR Or CurrentAddress > MAX_V2_TX_EEPROM_SIZE Then
                                     Return False
                                 End If
                             End If
@@ -114,7 +114,7 @@ Module modFile
                                 ' start 0200h.
                                 If PageDataIndex = 32 Then
                                     PageDataIndex = 0
-                                    StartAddress = OffsetAddress * &H10000 + CurrentAddress - CShort(31)
+                                    StartAddress = OffsetAddress * &H10000 + CurrentAddress - 31
                                     Eeprom(UBound(Eeprom)).PageStartAddress = StartAddress
 
                                     For j = 0 To UBound(PageDataEeprom)
@@ -143,14 +143,14 @@ Module modFile
 
                             If tgt = PROCESSOR.ML674001 Or tgt = PROCESSOR.S1C63177 Or _
                                tgt = PROCESSOR.FR81 Or tgt = PROCESSOR.S1C63658 Then
-                                If CurrentAddress > &HFFF& Then
+                                If CurrentAddress > MAX_V1_TX_EEPROM_SIZE Then
                                     ReDim Preserve Eeprom(UBound(Eeprom) - 1)
                                 End If
                             Else
                                 ' Data ending exactly at 1FFFh leaves CurrentAddress at 2000h, and
                                 ' the page just stored is the empty one appended after the last
                                 ' full page, so it is removed.
-                                If CurrentAddress > &H1FFF& Then
+                                If CurrentAddress > MAX_V2_TX_EEPROM_SIZE Then
                                     ReDim Preserve Eeprom(UBound(Eeprom) - 1)
                                 End If
                             End If
@@ -232,7 +232,7 @@ ErrorHandler:
                                 ' Pages are added contiguously up to the one holding this byte, so
                                 ' an image based high still allocates every lower page, filled
                                 ' with FF.
-                                Do While UBound(FlashRom) < (CurrentAddress \ &H100)
+                                Do While UBound(FlashRom) < (CurrentAddress \ MAIN_CPU_PAGE_SIZE)
                                     ReDim Preserve FlashRom(UBound(FlashRom) + 1)
                                     FlashRom(UBound(FlashRom)).Initialize()
                                     ReDim Preserve ReadFlashRom(UBound(ReadFlashRom) + 1)
@@ -242,13 +242,13 @@ ErrorHandler:
                                         FlashRom(UBound(FlashRom)).data(j) = &HFF
                                         ReadFlashRom(UBound(ReadFlashRom)).data(j) = &HFF
                                     Next j
-                                    FlashRom(UBound(FlashRom)).PageStartAddress = UBound(FlashRom) * &H100
-                                    ReadFlashRom(UBound(ReadFlashRom)).PageStartAddress = UBound(ReadFlashRom) * &H100
+                                    FlashRom(UBound(FlashRom)).PageStartAddress = UBound(FlashRom) * MAIN_CPU_PAGE_SIZE
+                                    ReadFlashRom(UBound(ReadFlashRom)).PageStartAddress = UBound(ReadFlashRom) * MAIN_CPU_PAGE_SIZE
                                 Loop
                                 ' Page is address \ 256 and slot is address Mod 256, e.g. 10234h
                                 ' goes to page 258, slot 34h. Each byte is placed by its own
                                 ' address, so record order does not matter.
-                                FlashRom(CurrentAddress \ &H100).data(CurrentAddress Mod &H100) = Val("&H" & Mid$(TmpStr, 10 + (i * 2), 2) & "&")
+                                FlashRom(CurrentAddress \ MAIN_CPU_PAGE_SIZE).data(CurrentAddress Mod MAIN_CPU_PAGE_SIZE) = Val("&H" & Mid$(TmpStr, 10 + (i * 2), 2) & "&")
                                 CurrentAddress = CurrentAddress + 1
                             Next i
                     End Select
@@ -317,7 +317,7 @@ ErrorHandler:
                         ' offset 1 and address 12FFh give start 11200h.
                         If PageDataIndex = &H100 Then
                             PageDataIndex = 0
-                            StartAddress = OffsetAddress * &H10000 + CurrentAddress - CInt(255)
+                            StartAddress = OffsetAddress * &H10000 + CurrentAddress - 255
                             FlashRom(UBound(FlashRom)).PageStartAddress = StartAddress
 
                             For j = 0 To UBound(PageData)
