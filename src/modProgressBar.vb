@@ -9,15 +9,15 @@ Module modProgressBar
     Public Sub ControlBarStyleProgressBar(ByVal style As Integer)
         Select Case style
 
-            Case 1
+            Case STYLE_BLOCKS
 
                 FrmMain.PrgBarUpdate.Style = ProgressBarStyle.Blocks
 
-            Case 2
+            Case STYLE_CONTINUOUTS
 
                 FrmMain.PrgBarUpdate.Style = ProgressBarStyle.Continuous
 
-            Case 3
+            Case STYLE_MARQUEE
 
                 FrmMain.PrgBarUpdate.Style = ProgressBarStyle.Marquee
 
