@@ -145,7 +145,7 @@ Module modDefine
 
     Public Const STR_DWR_S02D As String = "DWR-S02D"
     Public Const STR_DWM_02 As String = "DWM-02"
-    Public Const STR_DWT_B01D As String = "DWT-B01N"
+    Public Const STR_DWT_B01N As String = "DWT-B01N"
     Public Const STR_DWM_02N As String = "DWM-02N"
     Public Const STR_DWR_S02DN As String = "DWR-S02DN"
     Public Const STR_DWR_P01DN As String = "DWR-P01DN"
