@@ -360,7 +360,7 @@ Module modDefine
     ''' These run 1 to 3, while the Windows Forms ProgressBarStyle enum numbers Blocks, Continuous
     ''' and Marquee 0 to 2, so they cannot be cast across unchanged.
     ''' </summary>
-    Public Const STYLE_CONTINUOUTS As Integer = 2
+    Public Const STYLE_CONTINUOUS As Integer = 2
     Public Const STYLE_MARQUEE As Integer = 3
 
     '******************************************************************************

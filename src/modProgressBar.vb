@@ -13,7 +13,7 @@ Module modProgressBar
 
                 FrmMain.PrgBarUpdate.Style = ProgressBarStyle.Blocks
 
-            Case STYLE_CONTINUOUTS
+            Case STYLE_CONTINUOUS
 
                 FrmMain.PrgBarUpdate.Style = ProgressBarStyle.Continuous
 

@@ -16,7 +16,7 @@ Public Class ProgressBarTests
 
         ControlBarStyleProgressBar(STYLE_MARQUEE)
         Assert.Equal(ProgressBarStyle.Marquee, form.PrgBarUpdate.Style)
-        ControlBarStyleProgressBar(STYLE_CONTINUOUTS)
+        ControlBarStyleProgressBar(STYLE_CONTINUOUS)
         Assert.Equal(ProgressBarStyle.Continuous, form.PrgBarUpdate.Style)
         ControlBarStyleProgressBar(STYLE_BLOCKS)
         Assert.Equal(ProgressBarStyle.Blocks, form.PrgBarUpdate.Style)
