@@ -458,7 +458,7 @@ Module modDefine
     End Enum
 
     Public Enum RSRCTYPE
-        DWR_S02DN_Channel_Plan_Japan
+        DWR_S02DN_Channel_Plan_CE21_27
         CYVIZO_Channel_Plan_Eu_CE33_38_V1
         CYVIZO_Channel_Plan_Eu_CE42_48_V1
         CYVIZO_Channel_Plan_US_Taiwan_UL14_25_V1

@@ -45,7 +45,7 @@ Module modFile
         Select Case tgt
             Case PROCESSOR.STM32
                 Select Case type
-                    Case RSRCTYPE.DWR_S02DN_Channel_Plan_Japan
+                    Case RSRCTYPE.DWR_S02DN_Channel_Plan_CE21_27
                         RsrcStr = My.Resources.Resource1.Channel_Plan_CE21_27__V1_150226A
                     Case RSRCTYPE.CYVIZO_Channel_Plan_Eu_CE33_38_V1
                         RsrcStr = My.Resources.Resource1.Channel_Plan_CE33_38__V1_130321A

@@ -6,7 +6,7 @@ Public Class ImageReaderTests
     <Fact>
     Public Sub ChannelPlanImagePutsEachPlansByteAtItsPageAndSlot()
         Dim plans = New Dictionary(Of RSRCTYPE, Short) From {
-            {RSRCTYPE.DWR_S02DN_Channel_Plan_Japan, CH_PLAN_CE21},
+            {RSRCTYPE.DWR_S02DN_Channel_Plan_CE21_27, CH_PLAN_CE21},
             {RSRCTYPE.CYVIZO_Channel_Plan_Eu_CE33_38_V1, CH_PLAN_CE33},
             {RSRCTYPE.CYVIZO_Channel_Plan_Eu_CE42_48_V1, CH_PLAN_CE42},
             {RSRCTYPE.CYVIZO_Channel_Plan_US_Taiwan_UL14_25_V1, CH_PLAN_U1416},
@@ -28,7 +28,7 @@ Public Class ImageReaderTests
 
     <Fact>
     Public Sub ChannelPlanImageRejectsOtherProcessorOrType()
-        Assert.False(modFile.Read_Resource_Channel_Plan(PROCESSOR.ML674001, RSRCTYPE.DWR_S02DN_Channel_Plan_Japan))
+        Assert.False(modFile.Read_Resource_Channel_Plan(PROCESSOR.ML674001, RSRCTYPE.DWR_S02DN_Channel_Plan_CE21_27))
         Assert.False(modFile.Read_Resource_Channel_Plan(PROCESSOR.STM32, RSRCTYPE.DWR_S02DN_CPU))
     End Sub
 
